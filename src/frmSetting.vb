@@ -251,7 +251,7 @@ Public Class frmSetting
         txtMenuName.Enabled = True
         txtMenuPath.Enabled = True
 
-        txtMenuName.Text = clsListbox.Item(lsbMenu.SelectedIndex)
+        txtMenuName.Text = clsListbox.GetMenuName(lsbMenu.SelectedIndex)
 
         txtMenuPath.Text = clsListbox.GetMenuPath(lsbMenu.SelectedIndex)
 

@@ -1,0 +1,5 @@
+Module mdlMain
+    Sub Main()
+        Application.Run(New frmMain)
+    End Sub
+End Module

@@ -1,0 +1,9 @@
+/* Stand-in for Windows' winmm.dll, the sound device, which this machine lacks: mciSendStringA only.
+   It writes the command that it is given (play "path") as one line to standard error and answers 0. */
+#include <stdio.h>
+
+long mciSendStringA(const char *command, char *answer, long answer_length, long callback)
+{
+    fprintf(stderr, "%s\n", command);
+    return 0;
+}
