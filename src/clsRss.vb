@@ -111,7 +111,6 @@ Public Class clsRss
                 blnParseing = False
                 objRssLog.write(C_MODULE_NAME, "I", "タイムアウト")
             End If
-            intCurrentRss = intCurrentRss + 1
 
             objParseThread = Nothing
         End If
@@ -256,8 +255,8 @@ Public Class clsRss
         Dim strTemp() As Char
         If strInfo Is Nothing Then Exit Sub
         strTemp = strInfo.ToCharArray
-        Do While strTemp(intAnchor) <> vbLf And intAnchor > 0 _
-                            And intAnchor < strTemp.Length - 1
+        Do While intAnchor > 0 AndAlso intAnchor < strTemp.Length - 1 _
+                            AndAlso strTemp(intAnchor) <> vbLf
             intAnchor = intAnchor + 1
         Loop
         intInfoStrStart = intAnchor

@@ -278,6 +278,18 @@ Private Enum KeyModifiers As Integer
 
     End Sub
 
+    Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+
+        ' The arrow keys step between headlines while the feed reader is closed.
+        If objRss.blnRssProcessing Then Exit Sub
+        If e.KeyCode = Keys.Left Then
+            objRss.PreviewRssTitle()
+        ElseIf e.KeyCode = Keys.Right Then
+            objRss.NextRssTitle()
+        End If
+
+    End Sub
+
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Dim objEtc As New clsEtc
 

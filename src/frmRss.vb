@@ -889,12 +889,11 @@ Public Class frmRss
         End If
         If strReturn Is Nothing Then
             strReturn = objXmlTemp.GetNodeValueArray("", "category", "")
-        End If
-
-        If objEtcTemp.ArrayEmpty(strReturn) Then
-            strReturn = Nothing
-        Else
-            lblCatName.Text = "category"
+            If objEtcTemp.ArrayEmpty(strReturn) Then
+                strReturn = Nothing
+            Else
+                lblCatName.Text = "category"
+            End If
         End If
 
         'あればコンボボックスに追加

@@ -75,10 +75,10 @@ Public Class frmSchedule
 
         ' Read the store before CtrlEnable and ShowListView, which both index these arrays.
         strKeyArray = objXml.GetKeyValueArray("schedule", "")
-        strTypeArray = objXml.GetNodeValueArray("schedule", "type", "")
-        strTitleArray = objXml.GetNodeValueArray("schedule", "title", "")
-        strExecPathArray = objXml.GetNodeValueArray("schedule", "exepath", "")
-        strSetArray = objXml.GetNodeValueArray("schedule", "set", "")
+        strTypeArray = objXml.GetNodeValueArrayOld("schedule", "type", "")
+        strTitleArray = objXml.GetNodeValueArrayOld("schedule", "title", "")
+        strExecPathArray = objXml.GetNodeValueArrayOld("schedule", "exepath", "")
+        strSetArray = objXml.GetNodeValueArrayOld("schedule", "set", "")
 
         CtrlEnable()
 
@@ -234,7 +234,7 @@ Public Class frmSchedule
                             intSelectIndex = i
                         End If
                     ElseIf rdbWeek.Checked = True Then
-                        If intGetWeekNo(Me.lsvSchedule.SelectedItems(0).SubItems(0).Text) = CDbl(strKeyArray(i).Substring(7, 1)) Then
+                        If "everywk" & intGetWeekNo(Me.lsvSchedule.SelectedItems(0).SubItems(0).Text) & Me.lsvSchedule.SelectedItems(0).SubItems(1).Text.Substring(0, 2) & Me.lsvSchedule.SelectedItems(0).SubItems(1).Text.Substring(3, 2) = strKeyArray(i) Then
                             intSelectIndex = i
                         End If
                     End If
