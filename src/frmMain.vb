@@ -262,10 +262,11 @@ Private Enum KeyModifiers As Integer
                 arrTmp = objRss.GetStrLink.Split(Chr(10))
                 Try
                     Dim uriLink As System.Uri = Nothing
-                    ' Only absolute http or https links are passed to the shell.
+                    ' Only absolute http or https links are passed to the desktop's opener, since
+                    ' Mono's shell execute finds no handler for a URL.
                     If System.Uri.TryCreate(arrTmp(intStrLinkIndex).Trim(), System.UriKind.Absolute, uriLink) AndAlso _
                         (uriLink.Scheme = System.Uri.UriSchemeHttp OrElse uriLink.Scheme = System.Uri.UriSchemeHttps) Then
-                        System.Diagnostics.Process.Start(uriLink.AbsoluteUri)
+                        System.Diagnostics.Process.Start("xdg-open", uriLink.AbsoluteUri)
                     Else
                         MsgBox("URLの取得に失敗しました。" & arrTmp(intStrLinkIndex), MsgBoxStyle.Information, "エラー")
                     End If

@@ -152,6 +152,7 @@ Public Class frmSchedule
                 Exit Sub
             End If
         End If
+        Call BoxUpdate()
 
         '**リストビューの先頭にダミーデータを追加
         strNewArray(0) = ""
