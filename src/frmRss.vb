@@ -819,11 +819,13 @@ Public Class frmRss
         strStatusBox(intMoveIndex) = strGarbageArray
 
         'リストビュー、ツリービュー更新
+        ' The index moves first: inserting the selected row raises SelectedIndexChanged, whose
+        ' BoxUpdate writes the boxes to intSelectIndex.
+        intSelectIndex = intMoveIndex
         lsvRss.Items.Remove(lsvSelect)
         lsvRss.Items.Insert(intMoveIndex, lsvSelect)
         lsvRss.Items(intBaceIndex).SubItems(0).Text = intBaceIndex + 1
         lsvSelect.SubItems(0).Text = intMoveIndex + 1
-        intSelectIndex = intMoveIndex
     End Sub
 
     '-------------------------------------------------------
