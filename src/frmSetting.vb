@@ -264,7 +264,7 @@ Public Class frmSetting
     Private Sub cmdHozon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHozon.Click
         '不透明度
         g_MainForm.Opacity = hsbOpacity.Value / 10
-        objXml.InsUpSetItem("opacity", g_MainForm.Opacity, "")
+        objXml.InsUpSetItem("opacity", hsbOpacity.Value / 10, "")
 
         'システムサウンド
         If chkSoundOn.Checked = True Then

@@ -22,10 +22,11 @@ Module mdlEtc
 #Region "アイコンイメージの取得"
     ''' <summary>
     ''' Declared without Ansi or Unicode, so VB marshals the strings as ANSI and the string fields
-    ''' of SHFILEINFO must use the same character size.
+    ''' of SHFILEINFO must use the same character size. The path goes as a plain LPStr, not copied back,
+    ''' since Mono cuts a copied-back path with Japanese characters short and throws.
     ''' </summary>
     Declare Function SHGetFileInfo Lib "shell32.dll" _
-    (ByVal pszPath As String, _
+    (<MarshalAs(UnmanagedType.LPStr)> ByVal pszPath As String, _
         ByVal dwFileAttributes As Integer, _
         ByRef psfi As SHFILEINFO, _
         ByVal cbFileInfo As Integer, _

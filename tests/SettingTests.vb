@@ -1,0 +1,119 @@
+''' <summary>
+''' The 設定 dialog (frmSetting): its settings and the メニュー設定 tab, as the panel's menu opens it.
+''' </summary>
+Public Class SettingTests
+
+    Private Function Listed(ByVal dlg As frmSetting) As String()
+        Return dlg.lsbMenu.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+    End Function
+
+    Private Function MenuTexts(ByVal panel As frmMain) As String()
+        Return panel.cmnu.MenuItems.Cast(Of MenuItem)().Select(Function(m) m.Text).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Edits the selected entry as a user does: types into the boxes and leaves them.
+    ''' </summary>
+    Private Sub Edit(ByVal dlg As frmSetting, ByVal strName As String, ByVal strPath As String)
+        dlg.txtMenuName.Text = strName
+        dlg.txtMenuPath.Text = strPath
+        CallProtected(dlg.txtMenuPath, "OnLeave", EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub Apply_StoresTheSettingsThatReopeningAndTheNextStartShow()
+        Dim strFolder As String = NewFolder()
+        Using panel As frmMain = StartPanel()
+            Using dlg As New frmSetting
+                dlg.Show()
+                dlg.hsbOpacity.Value = 7
+                dlg.chkSoundOn.Checked = True
+                dlg.txtSoundPath1.Text = strFolder & "/boot.wav"
+                dlg.txtSoundPath2.Text = strFolder & "/clock.wav"
+                dlg.txtSoundPath3.Text = strFolder & "/alarm.wav"
+                dlg.txtShcutImpPath.Text = strFolder
+                dlg.mrcInfoTime.Value = 300
+                dlg.cmbHotKey.SelectedItem = "B"c
+                dlg.rdbAcVisible.Checked = True
+                dlg.cmdHozon.PerformClick()
+            End Using
+            Assert.Equal("0.7", objXml.GetNodeValue("settings", "opacity", "value1"))
+            Assert.True(blnSound)
+            Assert.Equal(300S, intInfoTime)
+            Using dlg As New frmSetting
+                dlg.Show()
+                Assert.Equal({"7", "True", strFolder & "/boot.wav", strFolder & "/clock.wav", strFolder & "/alarm.wav", strFolder, "300", "B", "True"}, _
+                             {CStr(dlg.hsbOpacity.Value), CStr(dlg.chkSoundOn.Checked), dlg.txtSoundPath1.Text, dlg.txtSoundPath2.Text, dlg.txtSoundPath3.Text, _
+                              dlg.txtShcutImpPath.Text, CStr(dlg.mrcInfoTime.Value), dlg.cmbHotKey.Text, CStr(dlg.rdbAcVisible.Checked)})
+            End Using
+        End Using
+        Dim doc As New Xml.XmlDocument
+        doc.Load(IO.Path.Combine(Application.StartupPath, c_strXmlName))
+        blnSound = False
+        g_blnVisible = False
+        Using panel As frmMain = StartPanel(doc.DocumentElement.InnerXml)
+            Assert.True(blnSound)
+            Assert.Equal(300S, intInfoTime)
+            Assert.True(g_blnVisible)
+            Using dlg As New frmSetting
+                dlg.Show()
+                dlg.cmbHotKey.SelectedItem = "無効"
+                dlg.cmdHozon.PerformClick()
+            End Using
+            Assert.Equal("", objXml.GetNodeValue("settings", "hotkey", "value1"))
+            Assert.Equal("activevisible", objXml.GetNodeValue("settings", "hotkeyproc", "value1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuSettings_AddEditMoveDeleteAndApplyRebuildTheMenu()
+        Using panel As frmMain = StartPanel(), dlg As New frmSetting
+            dlg.Show()
+            For Each strName As String In {"Ａ", "Ｂ", "Ｃ"}
+                dlg.cmdMenuAdd.PerformClick()
+                Edit(dlg, strName, "/bin/" & strName)
+            Next
+            Assert.Equal({"Ａ", "Ｂ", "Ｃ"}, Listed(dlg))
+            dlg.lsbMenu.SelectedIndex = 2
+            dlg.cmdMoveUp.PerformClick()
+            Assert.Equal({"Ａ", "Ｃ", "Ｂ"}, Listed(dlg))
+            dlg.lsbMenu.SelectedIndex = 0
+            dlg.cmdMoveDown.PerformClick()
+            Assert.Equal({"Ｃ", "Ａ", "Ｂ"}, Listed(dlg))
+            Edit(dlg, "Ａ２", "/bin/a2")
+            dlg.lsbMenu.SelectedIndex = 0
+            dlg.cmdMenuDelete.PerformClick()
+            Assert.Equal({"Ａ２", "Ｂ"}, Listed(dlg))
+            dlg.cmdHozon.PerformClick()
+            Assert.Equal({"/bin/a2", "/bin/Ｂ"}, objXml.GetKeyValueArray("shortcuts", "sort"))
+            Assert.Equal({"Ａ２", "Ｂ", vbTab, "設定", "ＲＳＳリーダ", "スケジューラ", "終了"}, MenuTexts(panel))
+            dlg.cmdMenuAllDel.PerformClick()
+            Assert.Empty(Listed(dlg))
+            dlg.cmdHozon.PerformClick()
+            Assert.Empty(objXml.GetKeyValueArray("shortcuts", "sort"))
+            Assert.Equal({vbTab, "設定", "ＲＳＳリーダ", "スケジューラ", "終了"}, MenuTexts(panel))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuSettings_PasteAndImportAddFilesAndShortcuts()
+        Dim strFolder As String = NewFolder()
+        For Each strFile As String In {"ツール.lnk", "エディタ.lnk", "読んで.txt"}
+            IO.File.WriteAllText(IO.Path.Combine(strFolder, strFile), "")
+        Next
+        Using panel As frmMain = StartPanel(), dlg As New frmSetting
+            dlg.Show()
+            ' Folders and missing files on the clipboard are passed over.
+            Clipboard.SetDataObject(New DataObject(DataFormats.FileDrop, New String() {strFolder & "/読んで.txt", strFolder, strFolder & "/無い.txt"}), True)
+            dlg.cmdPaste.PerformClick()
+            Assert.Equal(1, dlg.lsbMenu.Items.Count)
+            Assert.EndsWith("読んで.txt", Listed(dlg)(0))
+            dlg.txtShcutImpPath.Text = strFolder
+            dlg.cmdImport.PerformClick()
+            Assert.Equal({"エディタ", "ツール"}, Listed(dlg).Skip(1).OrderBy(Function(s) s))
+            dlg.cmdHozon.PerformClick()
+            Assert.Equal({strFolder & "/エディタ.lnk", strFolder & "/ツール.lnk", strFolder & "/読んで.txt"}.OrderBy(Function(s) s), _
+                         objXml.GetKeyValueArray("shortcuts", "sort").OrderBy(Function(s) s))
+        End Using
+    End Sub
+End Class
