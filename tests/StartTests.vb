@@ -14,21 +14,35 @@ Public Class StartTests
                 IO.File.Copy(strFile, IO.Path.Combine(strFolder, IO.Path.GetFileName(strFile)))
             End If
         Next
-        Return Process.Start(New ProcessStartInfo("mono", IO.Path.Combine(strFolder, "MyPanel.exe")) With {.UseShellExecute = False})
+        Return Process.Start(New ProcessStartInfo("mono", IO.Path.Combine(strFolder, "MyPanel.exe")) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
     End Function
 
-    Private Function Xdotool(ByVal strArgs As String) As Boolean
+    Private Function Xdotool(ByVal strArgs As String) As String
         Dim prc As Process = Process.Start(New ProcessStartInfo("xdotool", strArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim strOut As String = prc.StandardOutput.ReadToEnd()
         prc.WaitForExit()
-        Return prc.ExitCode = 0
+        Return strOut
+    End Function
+
+    ''' <summary>
+    ''' Waits for a visible panel window that was not there before and returns its id.
+    ''' </summary>
+    Private Function NewPanelWindow(ByVal strBefore As String) As String
+        Dim strId As String = Nothing
+        WaitFor(Function()
+                    strId = Xdotool("search --onlyvisible --name ^MyPanel$").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Except(strBefore.Split(vbLf)).FirstOrDefault()
+                    Return strId IsNot Nothing
+                End Function, 30)
+        Return strId
     End Function
 
     <Fact>
     Public Sub Start_CreatesTheSettingsFileAndShowsThePanel()
         Dim strFolder As String = NewFolder()
+        Dim strBefore As String = Xdotool("search --onlyvisible --name ^MyPanel$")
         Using prc As Process = StartProgram(strFolder)
             Try
-                Assert.True(WaitFor(Function() Xdotool("search --onlyvisible --name ^MyPanel$"), 30))
+                Assert.NotNull(NewPanelWindow(strBefore))
                 Dim doc As New XmlDocument
                 doc.Load(IO.Path.Combine(strFolder, c_strXmlName))
                 Assert.Equal({"shortcuts", "settings", "schedule", "rss"}, doc.DocumentElement.ChildNodes.Cast(Of XmlNode)().Select(Function(n) n.Name))
@@ -43,10 +57,15 @@ Public Class StartTests
         Dim strFolder As String = NewFolder()
         ' A location past the screen is reset to 10, 10 at the start, and 終了 saves that.
         IO.File.WriteAllText(IO.Path.Combine(strFolder, c_strXmlName), "<root>" & Categories(Setting("location", "5000").Replace("<value2></value2>", "<value2>5000</value2>")) & "</root>")
+        Dim strBefore As String = Xdotool("search --onlyvisible --name ^MyPanel$")
         Using prc As Process = StartProgram(strFolder)
-            Assert.True(WaitFor(Function() Xdotool("search --onlyvisible --name ^MyPanel$"), 30))
-            Xdotool("mousemove 60 35 click 3 sleep 1 key Up sleep 0.5 key Return")
-            Assert.True(prc.WaitForExit(10000))
+            Try
+                Dim strId As String = NewPanelWindow(strBefore)
+                Xdotool("mousemove --window " & strId & " 50 25 click 3 sleep 1 key Up sleep 0.5 key Return")
+                Assert.True(prc.WaitForExit(10000))
+            Finally
+                If Not prc.HasExited Then prc.Kill()
+            End Try
         End Using
         Dim xml As New clsXml(IO.Path.Combine(strFolder, c_strXmlName))
         Assert.Equal("10", xml.GetNodeValue("settings", "location", "value1"))
