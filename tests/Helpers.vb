@@ -74,7 +74,7 @@ Module Helpers
     End Function
 
     ''' <summary>
-    ''' Writes an executable shell script that creates strMarker when it runs.
+    ''' Writes an executable shell script with strBody at strPath.
     ''' </summary>
     Function Script(ByVal strPath As String, ByVal strBody As String) As String
         IO.File.WriteAllText(strPath, "#!/bin/sh" & vbLf & strBody & vbLf)
