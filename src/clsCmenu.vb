@@ -66,22 +66,22 @@ Public Class clsCmenu
         '【sortを使用してソートする】
         For c = 1 To intMenuCnt - 1
             For Star = c - 1 To 0 Step -1
-                If OrgCInt(strMenuSortBox(c)) >= OrgCInt(strMenuSortBox(Star)) Then
+                If OrgCInt(strMenuSortBox(Star + 1)) >= OrgCInt(strMenuSortBox(Star)) Then
                     Exit For
                 End If
 
                 ' Path, text and sort value are swapped together so the three arrays stay aligned
                 ' by index.
-                tmp_strMenuPathBox = strMenuPathBox(c)
-                strMenuPathBox(c) = strMenuPathBox(Star)
+                tmp_strMenuPathBox = strMenuPathBox(Star + 1)
+                strMenuPathBox(Star + 1) = strMenuPathBox(Star)
                 strMenuPathBox(Star) = tmp_strMenuPathBox
 
-                tmp_strMenuPathBox = strMenuTextBox(c)
-                strMenuTextBox(c) = strMenuTextBox(Star)
+                tmp_strMenuPathBox = strMenuTextBox(Star + 1)
+                strMenuTextBox(Star + 1) = strMenuTextBox(Star)
                 strMenuTextBox(Star) = tmp_strMenuPathBox
 
-                tmp_strMenuPathBox = strMenuSortBox(c)
-                strMenuSortBox(c) = strMenuSortBox(Star)
+                tmp_strMenuPathBox = strMenuSortBox(Star + 1)
+                strMenuSortBox(Star + 1) = strMenuSortBox(Star)
                 strMenuSortBox(Star) = tmp_strMenuPathBox
             Next
         Next

@@ -53,20 +53,20 @@ Partial Public Class clsMenuListbox 'Listbox拡張用
         'ここから並び替え
         For cnt1 = 1 To intMenuCnt - 1
             For cnt2 = cnt1 - 1 To 0 Step -1
-                If OrgCInt(strMenuSortBox(cnt1)) >= OrgCInt(strMenuSortBox(cnt2)) Then
+                If OrgCInt(strMenuSortBox(cnt2 + 1)) >= OrgCInt(strMenuSortBox(cnt2)) Then
                     Exit For
                 End If
-                strSwap = strMenuPathBox(cnt1)
-                strMenuPathBox(cnt1) = strMenuPathBox(cnt2)
+                strSwap = strMenuPathBox(cnt2 + 1)
+                strMenuPathBox(cnt2 + 1) = strMenuPathBox(cnt2)
                 strMenuPathBox(cnt2) = strSwap
-                strSwap = strMenuTextBox(cnt1)
-                strMenuTextBox(cnt1) = strMenuTextBox(cnt2)
+                strSwap = strMenuTextBox(cnt2 + 1)
+                strMenuTextBox(cnt2 + 1) = strMenuTextBox(cnt2)
                 strMenuTextBox(cnt2) = strSwap
-                strSwap = strMenuSortBox(cnt1)
-                strMenuSortBox(cnt1) = strMenuSortBox(cnt2)
+                strSwap = strMenuSortBox(cnt2 + 1)
+                strMenuSortBox(cnt2 + 1) = strMenuSortBox(cnt2)
                 strMenuSortBox(cnt2) = strSwap
-                strSwap = strMenuFrequencyBox(cnt1)
-                strMenuFrequencyBox(cnt1) = strMenuFrequencyBox(cnt2)
+                strSwap = strMenuFrequencyBox(cnt2 + 1)
+                strMenuFrequencyBox(cnt2 + 1) = strMenuFrequencyBox(cnt2)
                 strMenuFrequencyBox(cnt2) = strSwap
             Next
         Next cnt1

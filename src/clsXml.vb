@@ -328,6 +328,7 @@ Public Class clsXml
                                         ' If the element holds several text or CDATA pieces, only
                                         ' the last one is kept.
                                         strNodeValues(i) = xmlData.Value
+                                        If strGetNode = strSortNode Then strSortValues(i) = xmlData.Value
                                     End If
                                 Loop
                             End If

@@ -485,7 +485,7 @@ Public Class frmRss
 
                 'ノードをツリーの直下に移動
 
-                trvRss.Nodes.Remove(NodeSelect)
+                NodeSelect.Remove()
                 trvRss.Nodes.Add(NodeSelect)
             Else
                 Dim blnCheck As Boolean = False
@@ -496,7 +496,7 @@ Public Class frmRss
                     ' a new folder node is created.
                     If tvnGroup.Text = strGroupBox(intSelectIndex) And tvnGroup.FirstNode IsNot Nothing Then
                         '移動
-                        trvRss.Nodes.Remove(NodeSelect)
+                        NodeSelect.Remove()
                         tvnGroup.Nodes.Add(NodeSelect)
                         blnCheck = True
                     End If
@@ -504,7 +504,7 @@ Public Class frmRss
                 'なければ作ってその中に移動
                 If blnCheck = False Then
                     Dim tvnNewGroup As New TreeNode(strGroupBox(intSelectIndex), 1, 1)
-                    trvRss.Nodes.Remove(NodeSelect)
+                    NodeSelect.Remove()
                     tvnNewGroup.Nodes.Add(NodeSelect)
                     trvRss.Nodes.Add(tvnNewGroup)
                 End If
@@ -729,7 +729,7 @@ Public Class frmRss
         SeaqNumber()
 
         '選択中のノードをツリービューから除く
-        trvRss.Nodes.Remove(NodeSelect)
+        NodeSelect.Remove()
 
         '選択中の値を除きリストビュー更新
         SetListView()

@@ -182,13 +182,13 @@ Public Class frmSchedule
 
         Call CtrlEnable()
 
-        ' Set after ClearCtrlValue would reset it, so ClearCtrlValue runs last and a new entry
-        ' starts unchecked.
-        chkSet.Checked = True
         lsvSelect.BackColor = Color.Blue
         lsvSelect.ForeColor = Color.White
 
+        ' Set after ClearCtrlValue, which would reset it, so a new entry starts checked as its row
+        ' shows.
         Call ClearCtrlValue()
+        chkSet.Checked = True
 
     End Sub
 

@@ -361,7 +361,7 @@ Public Class frmSetting
                 clsListbox.ImpShortcut(txtShcutImpPath.Text)
             Case "cmdOpen"
                 If IO.Directory.Exists(txtShcutImpPath.Text) Then
-                    System.Diagnostics.Process.Start(txtShcutImpPath.Text)
+                    System.Diagnostics.Process.Start("xdg-open", ControlChars.Quote & txtShcutImpPath.Text & ControlChars.Quote)
                 Else
                     MsgBox("フォルダが存在しません。", MsgBoxStyle.Exclamation, "エラー")
                 End If
@@ -373,7 +373,7 @@ Public Class frmSetting
         Dim ClipData As IDataObject = Clipboard.GetDataObject()
 
         'ファイルドロップ
-        If ClipData.GetDataPresent(DataFormats.FileDrop) Then
+        If ClipData IsNot Nothing AndAlso ClipData.GetDataPresent(DataFormats.FileDrop) Then
             Dim strFileName() As String = CType(ClipData.GetData(DataFormats.FileDrop), String())
             For i As Short = 0 To strFileName.Length - 1
                 ' The capacity is checked before each file. Files added before the limit is

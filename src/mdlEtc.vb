@@ -191,14 +191,14 @@ Module mdlEtc
         For i = 1 To strValue.Length - 1
             For j = i - 1 To 0 Step -1
                 ' Keys compare as strings, so "10" sorts before "9".
-                If strSort(i) >= strSort(j) Then Exit For
+                If strSort(j + 1) >= strSort(j) Then Exit For
 
-                tmp = strValue(i)
-                strValue(i) = strValue(j)
+                tmp = strValue(j + 1)
+                strValue(j + 1) = strValue(j)
                 strValue(j) = tmp
 
-                tmp = strSort(i)
-                strSort(i) = strSort(j)
+                tmp = strSort(j + 1)
+                strSort(j + 1) = strSort(j)
                 strSort(j) = tmp
             Next
         Next

@@ -41,8 +41,9 @@ Module mdlTimeSc
         strTitle = objXml.GetNodeValue("schedule", strkey, "title")
         strType = objXml.GetNodeValue("schedule", strkey, "type")
         strExePath = objXml.GetNodeValue("schedule", strkey, "exepath")
-        ' Each key holds one entry, and its title must be set for the entry to count.
-        If strTitle <> "" Then
+        ' Each key holds one entry, and its title must be set and its set be "1"
+        ' (セット on) for the entry to count.
+        If strTitle <> "" AndAlso objXml.GetNodeValue("schedule", strkey, "set") = "1" Then
             If strType = "pgexe" Then
                 Try
                     If Not System.IO.File.Exists(strExePath) Then
@@ -67,7 +68,7 @@ Module mdlTimeSc
         strTitle = objXml.GetNodeValue("schedule", strkey, "title")
         strType = objXml.GetNodeValue("schedule", strkey, "type")
         strExePath = objXml.GetNodeValue("schedule", strkey, "exepath")
-        If strTitle <> "" Then
+        If strTitle <> "" AndAlso objXml.GetNodeValue("schedule", strkey, "set") = "1" Then
             If strType = "pgexe" Then
                 Try
                     If Not System.IO.File.Exists(strExePath) Then
@@ -89,7 +90,7 @@ Module mdlTimeSc
         strTitle = objXml.GetNodeValue("schedule", strkey, "title")
         strType = objXml.GetNodeValue("schedule", strkey, "type")
         strExePath = objXml.GetNodeValue("schedule", strkey, "exepath")
-        If strTitle <> "" Then
+        If strTitle <> "" AndAlso objXml.GetNodeValue("schedule", strkey, "set") = "1" Then
             If strType = "pgexe" Then
                 Try
                     If Not System.IO.File.Exists(strExePath) Then

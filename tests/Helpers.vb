@@ -40,9 +40,10 @@ Module Helpers
         Return "<item key=""" & strPath & """><text>" & strText & "</text><sort>" & strSort & "</sort><frequency>99</frequency></item>"
     End Function
 
-    Function ScheduleItem(ByVal strKey As String, ByVal strType As String, ByVal strTitle As String, ByVal strPath As String) As String
+    Function ScheduleItem(ByVal strKey As String, ByVal strType As String, ByVal strTitle As String, ByVal strPath As String, _
+                          Optional ByVal strSet As String = "1") As String
         Return "<item key=""" & strKey & """><type>" & strType & "</type><title>" & strTitle & "</title><exepath>" & _
-            strPath & "</exepath><set>1</set></item>"
+            strPath & "</exepath><set>" & strSet & "</set></item>"
     End Function
 
     Function Feed(ByVal strUrl As String, ByVal strTitle As String, ByVal strSort As String, ByVal strSet As String, _
@@ -81,6 +82,14 @@ Module Helpers
         Process.Start("chmod", "+x " & strPath).WaitForExit()
         Return strPath
     End Function
+
+    ''' <summary>
+    ''' Puts a fake xdg-open first on PATH, which writes what it is handed to strFolder/opened.
+    ''' </summary>
+    Sub FakeOpener(ByVal strFolder As String)
+        Script(IO.Path.Combine(strFolder, "xdg-open"), "echo ""$1"" > " & strFolder & "/opened")
+        Environment.SetEnvironmentVariable("PATH", strFolder & ":" & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
 
     Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal intSeconds As Integer = 10) As Boolean
         Dim dtmEnd As Date = Now.AddSeconds(intSeconds)

@@ -66,8 +66,7 @@ Public Class RssTests
     <Fact>
     Public Sub Click_HandsTheLinkOfTheCurrentHeadlineToTheOpener()
         Dim strFolder As String = NewFolder()
-        Script(IO.Path.Combine(strFolder, "xdg-open"), "echo ""$1"" > " & strFolder & "/opened")
-        Environment.SetEnvironmentVariable("PATH", strFolder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        FakeOpener(strFolder)
         Dim strFeed As String = FeedFile("ニュース", "一つ目", "http://127.0.0.1/a", "", "二つ目", "http://127.0.0.1/b", "")
         Using panel As frmMain = StartTicker(Feed(strFeed, "ニュース", "1", "1"))
             Dim strTitle As String = "", strInfo As String = ""
@@ -153,8 +152,12 @@ Public Class RssReaderTests
                                                        Feed("http://127.0.0.1/c", "Ｃ", "3", "0").Replace("<group></group>", "<group>国内</group>"))), _
               dlg As New frmRss
             dlg.Show()
-            Assert.Equal({"国内", "Ｂ"}, dlg.trvRss.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
-            Assert.Equal({"Ａ", "Ｃ"}, dlg.trvRss.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Dim tree = Function() String.Join(" ", dlg.trvRss.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text & "(" & String.Join(",", n.Nodes.Cast(Of TreeNode)().Select(Function(c) c.Text)) & ")"))
+            Assert.Equal("国内(Ａ,Ｃ) Ｂ()", tree())
+            dlg.trvRss.SelectedNode = dlg.trvRss.Nodes(0).Nodes(0)
+            dlg.cmbGroup.Text = "海外"
+            dlg.trvRss.SelectedNode = dlg.trvRss.Nodes(1)
+            Assert.Equal("国内(Ｃ) Ｂ() 海外(Ａ)", tree())
             dlg.rdbSortMode.Checked = True
             Assert.Equal({"1 Ａ", "2 Ｂ", "3 Ｃ"}, Rows(dlg))
 
@@ -163,6 +166,7 @@ Public Class RssReaderTests
             dlg.lsvRss.Items(2).Selected = True
             dlg.cmdDelete.PerformClick()
             Assert.Equal({"1 Ａ２", "2 Ｂ"}, Rows(dlg))
+            Assert.Equal("国内() Ｂ() 海外(Ａ２)", tree())
 
             dlg.lsvRss.Items(1).Selected = True
             dlg.cmdUpper.PerformClick()
@@ -174,7 +178,7 @@ Public Class RssReaderTests
             dlg.cmdReg.PerformClick()
             Assert.Equal({"http://127.0.0.1/b", "http://127.0.0.1/a"}, objXml.GetKeyValueArray("rss", "sort"))
             Assert.Equal({"Ｂ", "Ａ２"}, objXml.GetNodeValueArray("rss", "title", "sort"))
-            Assert.Equal({"", "国内"}, objXml.GetNodeValueArray("rss", "group", "sort"))
+            Assert.Equal({"", "海外"}, objXml.GetNodeValueArray("rss", "group", "sort"))
         End Using
     End Sub
 

@@ -20,7 +20,7 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub Entries_KeepTheirOwnFieldsAfterApplyAndReopening()
+    Public Sub Entries_KeepTheirOwnFieldsAndSetAfterApplyAndReopening()
         Using panel As frmMain = StartPanel()
             Using dlg As New frmSchedule
                 dlg.Show()
@@ -30,7 +30,10 @@ Public Class ScheduleTests
                 FillDate(dlg, "2026", "12", "20", "10", "00", "A")
                 dlg.cmbType.SelectedItem = "プログラム実行"
                 dlg.txtExecPath.Text = "/bin/true"
+                dlg.chkSet.Checked = False
                 dlg.cmdReg.PerformClick()
+                ' A new entry starts set on; A was set off.
+                Assert.Equal({"0", "1"}, objXml.GetNodeValueArrayOld("schedule", "set", ""))
             End Using
             Using dlg As New frmSchedule
                 dlg.Show()
@@ -99,20 +102,26 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub ScheduleCheck_RunsTheEntriesOfTheCurrentMinute()
+    Public Sub ScheduleCheck_RunsTheEntriesOfTheCurrentMinuteThatAreSetOn()
         Dim strFolder As String = NewFolder()
         Dim strWav As String = IO.Path.Combine(strFolder, "alarm.wav")
         IO.File.WriteAllText(strWav, "")
         Dim strDaily As String = Script(IO.Path.Combine(strFolder, "daily.sh"), "touch " & strFolder & "/daily")
         Dim strDated As String = Script(IO.Path.Combine(strFolder, "dated.sh"), "touch " & strFolder & "/dated")
-        ' The keys below must stay those of the current minute while the check runs.
-        If Now.Second >= 55 Then Threading.Thread.Sleep((61 - Now.Second) * 1000)
+        ' The keys below must stay those of the current minute while both checks run.
+        If Now.Second >= 45 Then Threading.Thread.Sleep((61 - Now.Second) * 1000)
         Dim strHHmm As String = Now.ToString("HHmm")
-        Using panel As frmMain = StartPanel(Categories(Setting("soundswitch", "on") & Setting("alarmsound", strWav), strSchedule:= _
-                ScheduleItem(Now.ToString("yyyyMMdd") & strHHmm, "pgexe", "日付", strDated) & _
-                ScheduleItem("everywk" & (CInt(Now.DayOfWeek) + 1) & strHHmm, "alarm", "会議", "") & _
-                ScheduleItem("everywk0" & strHHmm, "pgexe", "毎日", strDaily)))
-            Dim lstTexts As List(Of String) = Nothing
+        Dim entries = Function(strSet As String) Categories(Setting("soundswitch", "on") & Setting("alarmsound", strWav), strSchedule:= _
+                ScheduleItem(Now.ToString("yyyyMMdd") & strHHmm, "pgexe", "日付", strDated, strSet) & _
+                ScheduleItem("everywk" & (CInt(Now.DayOfWeek) + 1) & strHHmm, "alarm", "会議", "", strSet) & _
+                ScheduleItem("everywk0" & strHHmm, "pgexe", "毎日", strDaily, strSet))
+        Dim lstTexts As List(Of String) = Nothing
+        Using panel As frmMain = StartPanel(entries("0"))
+            Assert.Equal("", StandardError(Sub() lstTexts = Answer(Sub() ScheduleCheck())))
+            Assert.Empty(lstTexts)
+            Assert.False(WaitFor(Function() IO.File.Exists(strFolder & "/daily") Or IO.File.Exists(strFolder & "/dated"), 2))
+        End Using
+        Using panel As frmMain = StartPanel(entries("1"))
             Dim strErr As String = StandardError(Sub() lstTexts = Answer(Sub() ScheduleCheck()))
             Assert.Equal({"スケジュール管理:会議の時間です。"}, lstTexts)
             Assert.Equal("play """ & strWav & """" & vbLf, strErr)

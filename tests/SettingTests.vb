@@ -116,4 +116,60 @@ Public Class SettingTests
                          objXml.GetKeyValueArray("shortcuts", "sort").OrderBy(Function(s) s))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TwelveShortcuts_KeepTheirSortOrderInTheMenuAndMenuSettings()
+        Dim strFolder As String = NewFolder()
+        Dim strShortcuts As String = ""
+        Dim strNames(11) As String
+        For i As Integer = 0 To 11
+            strNames(i) = "entry" & i
+            strShortcuts &= Shortcut(Script(strFolder & "/tool" & i & ".sh", "echo " & i & " > " & strFolder & "/ran"), strNames(i), CStr(i))
+        Next
+        Using panel As frmMain = StartPanel(Categories(strShortcuts:=strShortcuts))
+            Assert.Equal(strNames, MenuTexts(panel).Take(12))
+            panel.cmnu.MenuItems(9).PerformClick()
+            Assert.True(WaitFor(Function() IO.File.Exists(strFolder & "/ran")))
+            Assert.Equal("9" & vbLf, IO.File.ReadAllText(strFolder & "/ran"))
+            Using dlg As New frmSetting
+                dlg.Show()
+                Assert.Equal(strNames, Listed(dlg))
+                dlg.cmdHozon.PerformClick()
+            End Using
+            Assert.Equal(strNames, MenuTexts(panel).Take(12))
+            Using dlg As New frmSetting
+                dlg.Show()
+                Assert.Equal(strNames, Listed(dlg))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuSettings_OpenHandsAnExistingFolderToTheOpener()
+        Dim strFolder As String = NewFolder()
+        FakeOpener(strFolder)
+        Dim strOpen As String = IO.Path.Combine(strFolder, "ショート カット")
+        IO.Directory.CreateDirectory(strOpen)
+        Using panel As frmMain = StartPanel(), dlg As New frmSetting
+            dlg.Show()
+            dlg.txtShcutImpPath.Text = strOpen & "/無い"
+            Assert.Equal({"エラー:フォルダが存在しません。"}, Answer(Sub() dlg.cmdOpen.PerformClick()))
+            dlg.txtShcutImpPath.Text = strOpen
+            dlg.cmdOpen.PerformClick()
+            Assert.True(WaitFor(Function() IO.File.Exists(strFolder & "/opened")))
+            Assert.Equal(strOpen & vbLf, IO.File.ReadAllText(strFolder & "/opened"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuSettings_PasteOfAnEmptyClipboardAddsNothing()
+        Using panel As frmMain = StartPanel(), dlg As New frmSetting
+            dlg.Show()
+            Clipboard.Clear()
+            dlg.cmdPaste.PerformClick()
+            Assert.Empty(Listed(dlg))
+            dlg.cmdMenuAdd.PerformClick()
+            Assert.Equal({"New Menu Item"}, Listed(dlg))
+        End Using
+    End Sub
 End Class

@@ -60,6 +60,11 @@ Public Class XmlLogTests
     End Sub
 
     <Fact>
+    Public Sub Sort_MovesEachKeyBackPastEveryGreaterKey()
+        Assert.Equal({"零", "一", "二"}, Sort({"一", "二", "零"}, {"1", "2", "0"}))
+    End Sub
+
+    <Fact>
     Public Sub Log_WritesOneLineAWriteAndRotatesPastOneMebibyte()
         Dim strPath As String = IO.Path.Combine(NewFolder(), "RssProc.log")
         Dim log As New clsLog(strPath)
