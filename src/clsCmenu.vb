@@ -96,6 +96,8 @@ Public Class clsCmenu
             AddHandler MenuItem.Click, AddressOf MenuItem_Click
             CMenu.MenuItems.Add(MenuItem)
         Next
+        ' From here on intMenuCnt counts the shortcuts in the menu, at most intMenuListMax.
+        intMenuCnt = intMenuBox
         ' The separator ends up at index intMenuCnt; the fixed entries below take intMenuCnt + 1
         ' to + 4, which Click and DrawItem rely on.
         MenuItem = New MenuItem(strSeparator)
@@ -205,6 +207,7 @@ Public Class clsCmenu
                     Dim bmp As Bitmap = Icon.FromHandle(sfi.hIcon).ToBitmap()
                     e.Graphics.DrawImage(bmp, rc)
                     bmp.Dispose()
+                    DestroyIcon(sfi.hIcon)
                 End If
             Else
                 Dim objAsm As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly()
@@ -245,14 +248,16 @@ Public Class clsCmenu
                 Dim w As Integer = CInt(e.Graphics.MeasureString(shortcutString, SystemInformation.MenuFont, Integer.MaxValue, sf).Width)
                 ' The shortcut text is right-aligned, 24 px from the right edge.
                 e.Graphics.DrawString(shortcutString, SystemInformation.MenuFont, b, e.Bounds.Right - w - 24, e.Bounds.Top + z, sf)
-                sf.Dispose()
             End If
+            sf.Dispose()
         End If
 
         ' b stays Nothing for the separator, because none of the brush branches ran.
         If Not b Is Nothing Then
             b.Dispose()
         End If
+        SolidBrushWhite.Dispose()
+        SolidBrushGray.Dispose()
     End Sub
 
     Private Sub MenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -272,12 +277,15 @@ Public Class clsCmenu
                 Case intMenuCnt + 1
                     Dim Form As New frmSetting
                     Form.ShowDialog()
+                    Form.Dispose()
                 Case intMenuCnt + 2
                     Dim Form As New frmRss
                     Form.ShowDialog()
+                    Form.Dispose()
                 Case intMenuCnt + 3
                     Dim Form As New frmSchedule
                     Form.ShowDialog()
+                    Form.Dispose()
                 Case intMenuCnt + 4
                     g_MainForm.Close()
             End Select

@@ -2,7 +2,7 @@ Option Explicit On
 Imports Microsoft.VisualBasic
 Imports System
 Public Class clsEtc
-    Private Declare Function PlaySound2 Lib "winmm.dll" Alias "mciSendStringA" (ByVal lpstrCommand As String, ByVal lpstrReturnString As String, ByVal uReturnLength As Long, ByVal hwndCallback As Long) As Long
+    Private Declare Function PlaySound2 Lib "winmm.dll" Alias "mciSendStringA" (ByVal lpstrCommand As String, ByVal lpstrReturnString As String, ByVal uReturnLength As Integer, ByVal hwndCallback As IntPtr) As Integer
     ''' <summary>
     ''' Returns without playing when the file is missing or blnSound is False.
     ''' </summary>

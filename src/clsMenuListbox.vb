@@ -112,12 +112,13 @@ Partial Public Class clsMenuListbox 'Listbox拡張用
                 ' it.
                 e.Graphics.DrawImage(img, e.Bounds.X, e.Bounds.Y, intIconW, intIconh)
                 img.Dispose()
+                DestroyIcon(shfi.hIcon)
             End If
             'テキスト描画
             strTempValue = CType(sender, ListBox).Items(e.Index).ToString
             e.Graphics.DrawString(strTempValue, e.Font, fgbrush, 23 + e.Bounds.X, e.Bounds.Y)
-            fgbrush.Dispose()
         End If
+        fgbrush.Dispose()
 
     End Sub
 

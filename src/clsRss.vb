@@ -348,7 +348,7 @@ Public Class clsRss
             strTemp = strInfo.ToCharArray
             If strTemp.Length = 0 Then Return -1
 
-            For cnt = 0 To intInfoStrStart
+            For cnt = 0 To Math.Min(intInfoStrStart, strTemp.Length - 1)
                 If strTemp(cnt) = vbLf Then intLfCnt = intLfCnt + 1
             Next
             Return intLfCnt

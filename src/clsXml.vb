@@ -55,20 +55,22 @@ Public Class clsXml
             ' children.
             Dim ndList As XmlNodeList = selecteRoot.GetElementsByTagName(strNodeName)
 
+            ' The values are joined with NUL, which XML text cannot hold, so a value with line feeds
+            ' stays one entry.
             Dim i As Int16
             For i = 0 To ndList.Count - 1
                 If ndList.Item(i).Name = strNodeName Then
                     If strReturn = "" Then
                         strReturn = ndList.Item(i).InnerText
                     Else
-                        strReturn = strReturn & vbLf & ndList.Item(i).InnerText
+                        strReturn = strReturn & vbNullChar & ndList.Item(i).InnerText
                     End If
                 End If
             Next
 
             ' With no match strReturn is "", so the result is a one-element array holding "", not
             ' an empty array. When strParent names no element the function returns Nothing.
-            Return strReturn.Split(vbLf)
+            Return strReturn.Split(vbNullChar)
         End If
     End Function
 

@@ -653,6 +653,8 @@ Public Class frmRss
                 lblStatus.Text = "最終の状態：正常"
             ElseIf strStatusBox(intIndex) = "1" Then
                 lblStatus.Text = "最終の状態：エラー"
+            Else
+                lblStatus.Text = "最終の状態："
             End If
         End If
     End Sub
@@ -728,8 +730,10 @@ Public Class frmRss
         '一応番号に抜け番がないかチェック
         SeaqNumber()
 
-        '選択中のノードをツリービューから除く
+        '選択中のノードをツリービューから除く（空になったフォルダも除く）
+        Dim tvnGarbage As TreeNode = NodeSelect.Parent
         NodeSelect.Remove()
+        If tvnGarbage IsNot Nothing AndAlso tvnGarbage.FirstNode Is Nothing Then tvnGarbage.Remove()
 
         '選択中の値を除きリストビュー更新
         SetListView()
@@ -980,6 +984,10 @@ Public Class frmRss
 
         '項目全クリア
         ClearValueControl()
+        ' Clearing the title box blanks the new node and row through TextChanged, so their label
+        ' is set again.
+        NodeSelect.Text = strtItemList(1)
+        lsvSelect.SubItems(1).Text = strtItemList(1)
 
         'URL入力可に選択データの表示
         txtUrl.Enabled = True

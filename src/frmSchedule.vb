@@ -505,10 +505,16 @@ Public Class frmSchedule
                 Return True
             End If
         Else
-            If Me.txtYear.Text = "" Or Me.cmbMonth.SelectedItem = "" Or Me.cmbDay.SelectedItem = "" Then
+            If Me.txtYear.Text.Length <> 4 Or Me.cmbMonth.SelectedItem = "" Or Me.cmbDay.SelectedItem = "" Then
                 MsgBox("指定日は必須です。", MsgBoxStyle.Exclamation, "エラー")
                 Return True
             End If
+        End If
+
+        ' The key needs both two-digit parts of the time.
+        If Me.cmbHour.SelectedItem = "" Or Me.cmbMinute.SelectedItem = "" Then
+            MsgBox("時間は必須です。", MsgBoxStyle.Exclamation, "エラー")
+            Return True
         End If
 
         If Me.cmbType.SelectedItem = "" Then

@@ -1,7 +1,7 @@
 Public Class frmSetting
 
     Dim clsListbox As clsMenuListbox
-    Dim intSelectIndex As Short
+    Dim intSelectIndex As Short = -1
 
     Private Sub frmSetting_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strTmp As String
@@ -139,9 +139,9 @@ Public Class frmSetting
             strDir.RootFolder = Environment.SpecialFolder.Personal
         Else
             strDir.RootFolder = Environment.SpecialFolder.Desktop
+            strDir.SelectedPath = System.Windows.Forms.Application.StartupPath
         End If
 
-        strDir.SelectedPath = System.Windows.Forms.Application.StartupPath
         strDir.ShowNewFolderButton = False
         strDir.RootFolder = Environment.SpecialFolder.MyComputer
 
@@ -297,8 +297,10 @@ Public Class frmSetting
 
         If Me.rdbActive.Checked Then
             objXml.InsUpSetItem("hotkeyproc", "activeonly", "")
+            g_blnVisible = False
         ElseIf Me.rdbAcVisible.Checked Then
             objXml.InsUpSetItem("hotkeyproc", "activevisible", "")
+            g_blnVisible = True
         End If
 
         'メニュー設定
@@ -325,9 +327,9 @@ Public Class frmSetting
                 clsListbox.MenuDelete(intSelectIndex)
                 ' Picks the item to select after a delete. For example, deleting index 4 of 5
                 ' leaves 4 items, and 4 > 3 selects index 3.
-                If intSelectIndex < lsbMenu.Items.Count - 1 And (lsbMenu.Items.Count - 1) > 0 Then
+                If intSelectIndex <= lsbMenu.Items.Count - 1 And (lsbMenu.Items.Count - 1) >= 0 Then
                     lsbMenu.SelectedIndex = intSelectIndex
-                ElseIf intSelectIndex > lsbMenu.Items.Count - 1 And (lsbMenu.Items.Count - 1) > 0 Then
+                ElseIf intSelectIndex > lsbMenu.Items.Count - 1 And (lsbMenu.Items.Count - 1) >= 0 Then
                     lsbMenu.SelectedIndex = intSelectIndex - 1
                 End If
 
@@ -350,7 +352,7 @@ Public Class frmSetting
                     lsbMenu.SelectedIndex = intSelectIndex - 1
                 End If
             Case "cmdMoveDown"
-                If intSelectIndex < lsbMenu.Items.Count - 1 Then
+                If intSelectIndex >= 0 And intSelectIndex < lsbMenu.Items.Count - 1 Then
                     clsListbox.MoveDown(intSelectIndex)
                     lsbMenu.SelectedIndex = intSelectIndex + 1
                 End If

@@ -32,6 +32,11 @@ Module mdlEtc
         ByVal cbFileInfo As Integer, _
         ByVal uFlags As Integer) As IntPtr
 
+    ''' <summary>
+    ''' Frees the icon handle that SHGetFileInfo hands back with SHGFI_ICON, once it has been drawn.
+    ''' </summary>
+    Declare Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Integer
+
     Public Structure SHFILEINFO
         Public hIcon As IntPtr                       ' : アイコンのハンドル ICON
         Public iIcon As IntPtr                             ' : アイコンのインデックス番号
@@ -111,7 +116,7 @@ Module mdlEtc
             Case "z", "Z"
                 Return System.Windows.Forms.Keys.Z
             Case Else
-                Return "" '相当するキーがない場合
+                Return 0 '相当するキーがない場合
         End Select
     End Function
     Public Function strConvFileName(ByVal strValue As String) As String
@@ -158,8 +163,8 @@ Module mdlEtc
         If blnOpen = True Then  '開く場合
             shtStart = form.Opacity * 10
             shtEnd = 10
-            ' From near-transparent it steps by 2, so an opacity of 0 goes 0, 0.2, 0.4 up to 1.0.
-            If shtStart <= 1 Then
+            ' From fully transparent it steps by 2, so an opacity of 0 goes 0, 0.2, 0.4 up to 1.0.
+            If shtStart < 1 Then
                 i = 2
             Else
                 i = 1

@@ -26,15 +26,17 @@ Module mdlTimeSc
         Dim strTitle As String
         Dim strType As String
         Dim strExePath As String
+        ' The clock is read once, so every part of the keys comes from the same minute.
+        Dim dtmNow As Date = Now
 
-        strYY = Format(Now, "yyyy")
-        strMM = Format(Now, "MM")
-        strDD = Format(Now, "dd")
-        strHH = Format(Now, "HH")
-        strMin = Format(Now, "mm")
+        strYY = Format(dtmNow, "yyyy")
+        strMM = Format(dtmNow, "MM")
+        strDD = Format(dtmNow, "dd")
+        strHH = Format(dtmNow, "HH")
+        strMin = Format(dtmNow, "mm")
 
         '曜日取得
-        strDayW = strGetWeekNo(Format(Now, "dddd").Substring(0, 1))
+        strDayW = strGetWeekNo(Format(dtmNow, "dddd").Substring(0, 1))
 
         '毎週用（年月日無し）
         strkey = "everywk" & strDayW & strHH & strMin
@@ -48,8 +50,8 @@ Module mdlTimeSc
                 Try
                     If Not System.IO.File.Exists(strExePath) Then
                         MsgBox(strExePath & "が見つかりません。", MsgBoxStyle.Exclamation, "エラー")
-                        ' Leaving here skips every check after this one for this minute.
-                        Exit Sub
+                        ' Only this entry is skipped; the checks after it still run.
+                        Exit Try
                     End If
                     System.Diagnostics.Process.Start(strExePath)
                 Catch er As Exception
@@ -73,7 +75,7 @@ Module mdlTimeSc
                 Try
                     If Not System.IO.File.Exists(strExePath) Then
                         MsgBox(strExePath & "が見つかりません。", MsgBoxStyle.Exclamation, "エラー")
-                        Exit Sub
+                        Exit Try
                     End If
                     System.Diagnostics.Process.Start(strExePath)
                 Catch er As Exception

@@ -2,7 +2,7 @@
    It writes the command that it is given (play "path") as one line to standard error and answers 0. */
 #include <stdio.h>
 
-long mciSendStringA(const char *command, char *answer, long answer_length, long callback)
+int mciSendStringA(const char *command, char *answer, unsigned int answer_length, void *callback)
 {
     fprintf(stderr, "%s\n", command);
     return 0;

@@ -76,6 +76,14 @@ Public Class RssTests
             CallProtected(panel.lblInfo, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
             Assert.True(WaitFor(Function() IO.File.Exists(strFolder & "/opened")))
             Assert.Equal("http://127.0.0.1/b" & vbLf, IO.File.ReadAllText(strFolder & "/opened"))
+            ' Once the last window of the text has been shown, a click still opens the last link.
+            IO.File.Delete(strFolder & "/opened")
+            Do
+                objRss.DispRss(strTitle, strInfo)
+            Loop Until strInfo.Length = 1
+            CallProtected(panel.lblInfo, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Assert.True(WaitFor(Function() IO.File.Exists(strFolder & "/opened")))
+            Assert.Equal("http://127.0.0.1/b" & vbLf, IO.File.ReadAllText(strFolder & "/opened"))
         End Using
     End Sub
 
@@ -126,19 +134,25 @@ Public Class RssReaderTests
             For Each pair In {({"getinfonode", "title"}), ({"getcat", "政治"}), ({"catnode", "dc:subject"}), ({"group", "国内"}), ({"sort", "1"}), ({"set", "1"})}
                 Assert.Equal(pair(1), objXml.GetNodeValue("rss", strFeed, pair(0)))
             Next
+            ' The next feed added keeps its own label while the boxes are cleared.
+            dlg.cmdAdd.PerformClick()
+            Assert.Equal("新規項目", dlg.trvRss.SelectedNode.Text)
+            Assert.Equal({"1 ニュース", "2 新規項目"}, Rows(dlg))
         End Using
     End Sub
 
     <Fact>
     Public Sub Reader_ParseOffersBodyAndTheCategoryNode()
         Dim strFeed As String = IO.Path.Combine(NewFolder(), "feed.xml")
-        IO.File.WriteAllText(strFeed, "<rss><channel><title>ブログ</title><item><title>記事</title><description>本文</description>" & _
+        IO.File.WriteAllText(strFeed, "<rss><channel><title>ブログ" & vbLf & "日記帳</title><item><title>記事</title><description>本文</description>" & _
                              "<category>日記</category></item></channel></rss>")
         Using panel As frmMain = StartPanel(), dlg As New frmRss
             dlg.Show()
             dlg.cmdAdd.PerformClick()
             dlg.txtUrl.Text = strFeed
             dlg.cmdParse.PerformClick()
+            ' A title of two lines is taken whole.
+            Assert.Equal("ブログ" & vbLf & "日記帳", dlg.txtTitle.Text)
             Assert.Equal({"タイトル", "本文"}, dlg.cmbGetInfo.Items.Cast(Of String)())
             Assert.Equal({"", "日記"}, dlg.cmbCategory.Items.Cast(Of String)())
             Assert.Equal("category", dlg.lblCatName.Text)
@@ -166,7 +180,7 @@ Public Class RssReaderTests
             dlg.lsvRss.Items(2).Selected = True
             dlg.cmdDelete.PerformClick()
             Assert.Equal({"1 Ａ２", "2 Ｂ"}, Rows(dlg))
-            Assert.Equal("国内() Ｂ() 海外(Ａ２)", tree())
+            Assert.Equal("Ｂ() 海外(Ａ２)", tree())
 
             dlg.lsvRss.Items(1).Selected = True
             dlg.cmdUpper.PerformClick()

@@ -84,12 +84,17 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub Apply_RefusesAnEntryWithoutDateTypeTitleOrAnExistingProgram()
+    Public Sub Apply_RefusesAnEntryWithoutDateTimeTypeTitleOrAnExistingProgram()
         Using panel As frmMain = StartPanel(), dlg As New frmSchedule
             dlg.Show()
             dlg.cmdAdd.PerformClick()
             Assert.Equal({"エラー:指定日は必須です。"}, Answer(Sub() dlg.cmdReg.PerformClick()))
-            FillDate(dlg, "2026", "12", "25", "12", "00", "")
+            FillDate(dlg, "26", "12", "25", "12", "00", "")
+            Assert.Equal({"エラー:指定日は必須です。"}, Answer(Sub() dlg.cmdReg.PerformClick()))
+            dlg.txtYear.Text = "2026"
+            dlg.cmbMinute.SelectedItem = Nothing
+            Assert.Equal({"エラー:時間は必須です。"}, Answer(Sub() dlg.cmdReg.PerformClick()))
+            dlg.cmbMinute.SelectedItem = "00"
             dlg.cmbType.SelectedItem = Nothing
             Assert.Equal({"エラー:タイプは必須です。"}, Answer(Sub() dlg.cmdReg.PerformClick()))
             dlg.cmbType.SelectedItem = "プログラム実行"

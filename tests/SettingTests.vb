@@ -87,6 +87,18 @@ Public Class SettingTests
             dlg.cmdHozon.PerformClick()
             Assert.Equal({"/bin/a2", "/bin/Ｂ"}, objXml.GetKeyValueArray("shortcuts", "sort"))
             Assert.Equal({"Ａ２", "Ｂ", vbTab, "設定", "ＲＳＳリーダ", "スケジューラ", "終了"}, MenuTexts(panel))
+            ' Before any entry is selected, a path left by the browse button is stored in none.
+            Using dlg2 As New frmSetting
+                dlg2.Show()
+                dlg2.txtMenuPath.Text = "/bin/x"
+                CallProtected(dlg2.cmdMmenuPath, "OnLeave", EventArgs.Empty)
+                Assert.Equal({"Ａ２", "Ｂ"}, Listed(dlg2))
+            End Using
+            ' Deleting the last entry selects the one before it.
+            dlg.lsbMenu.SelectedIndex = 1
+            dlg.cmdMenuDelete.PerformClick()
+            Assert.Equal({"Ａ２"}, Listed(dlg))
+            Assert.Equal(0, dlg.lsbMenu.SelectedIndex)
             dlg.cmdMenuAllDel.PerformClick()
             Assert.Empty(Listed(dlg))
             dlg.cmdHozon.PerformClick()

@@ -123,11 +123,16 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub Hotkey_IsNotRegisteredWhenSetToNone()
-        Using panel As frmMain = StartPanel(Categories(Setting("hotkey", "無効") & Setting("hotkeyproc", "activevisible")))
-            SendHotkey(panel, Keys.A)
-            Assert.True(panel.Visible)
-        End Using
+    Public Sub Hotkey_IsNotRegisteredWhenSetToNoneOrToNoLetter()
+        ' A value that is no letter gives no key, and the start goes on.
+        Assert.Equal(0, GetHotKeyValue("1"))
+        For Each strKey As String In {"無効", "1"}
+            Using panel As frmMain = StartPanel(Categories(Setting("hotkey", strKey) & Setting("hotkeyproc", "activevisible")))
+                SendHotkey(panel, Keys.A)
+                Assert.True(panel.Visible)
+                Assert.True(panel.timSc.Enabled)
+            End Using
+        Next
     End Sub
 
     <Fact>
@@ -163,17 +168,20 @@ Public Class StartTests
 
     <Fact>
     Public Sub Menu_TheFixedEntriesOpenTheirDialogs()
-        Using panel As frmMain = StartPanel()
-            Dim lstOpened As New List(Of String)
-            For i As Integer = 1 To 3
-                Answer(Sub() panel.cmnu.MenuItems(i).PerformClick(), _
-                       Sub(frm)
-                           lstOpened.Add(frm.Name)
-                           CType(frm.Controls.Find("cmdClose", True)(0), Button).PerformClick()
-                       End Sub)
-            Next
-            Assert.Equal({"frmSetting", "frmRss", "frmSchedule"}, lstOpened)
-            Assert.False(objRss.blnRssProcessing)
-        End Using
+        ' With more than fifty shortcuts the menu lists the first fifty, and the fixed entries follow.
+        For Each strShortcuts As String In {"", String.Concat(Enumerable.Range(0, 53).Select(Function(n) Shortcut("/bin/" & n, "項目" & n, CStr(n))))}
+            Using panel As frmMain = StartPanel(Categories(strShortcuts:=strShortcuts))
+                Dim lstOpened As New List(Of String)
+                For i As Integer = panel.cmnu.MenuItems.Count - 4 To panel.cmnu.MenuItems.Count - 2
+                    Answer(Sub() panel.cmnu.MenuItems(i).PerformClick(), _
+                           Sub(frm)
+                               lstOpened.Add(frm.Name)
+                               CType(frm.Controls.Find("cmdClose", True)(0), Button).PerformClick()
+                           End Sub)
+                Next
+                Assert.Equal({"frmSetting", "frmRss", "frmSchedule"}, lstOpened)
+                Assert.False(objRss.blnRssProcessing)
+            End Using
+        Next
     End Sub
 End Class
