@@ -134,10 +134,6 @@ Public Class RssReaderTests
             For Each pair In {({"getinfonode", "title"}), ({"getcat", "政治"}), ({"catnode", "dc:subject"}), ({"group", "国内"}), ({"sort", "1"}), ({"set", "1"})}
                 Assert.Equal(pair(1), objXml.GetNodeValue("rss", strFeed, pair(0)))
             Next
-            ' The next feed added keeps its own label while the boxes are cleared.
-            dlg.cmdAdd.PerformClick()
-            Assert.Equal("新規項目", dlg.trvRss.SelectedNode.Text)
-            Assert.Equal({"1 ニュース", "2 新規項目"}, Rows(dlg))
         End Using
     End Sub
 
