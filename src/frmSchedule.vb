@@ -116,7 +116,7 @@ Public Class frmSchedule
 
                 ElseIf rdbWeek.Checked = True And strKeyArray(i).Substring(0, 7) = "everywk" Then
                     ' A key "everywk20705" shows as the Monday label and "07:05".
-                    strData(0) = strGetMonth(CShort(strKeyArray(i).Substring(7, 1)))
+                    strData(0) = strGetWeek(CShort(strKeyArray(i).Substring(7, 1)))
                     strData(1) = strKeyArray(i).Substring(8, 2) & ":" & strKeyArray(i).Substring(10, 2)
 
                     If strTypeArray(i) = "alarm" Then
@@ -141,7 +141,7 @@ Public Class frmSchedule
 
     End Sub
 
-    Private Sub cmdAdd_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
+    Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
 
         Dim objListItem As ListViewItem
         Dim strNewArray(4) As String
@@ -192,7 +192,7 @@ Public Class frmSchedule
 
     End Sub
 
-    Private Sub rdbDay_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbDay.Click, rdbWeek.Click
+    Private Sub rdbDay_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbDay.Click, rdbWeek.Click
 
         ' Handles Click, so Checked has already moved; on invalid input the pair is switched back
         ' to keep the current entry editable.
@@ -366,7 +366,7 @@ Public Class frmSchedule
             cmbHour.SelectedItem = Me.strKeyArray(intSelectIndex).Substring(8, 2)
             cmbMinute.SelectedItem = Me.strKeyArray(intSelectIndex).Substring(10, 2)
         Else
-            cmbWeek.SelectedItem = strGetMonth(CInt(Me.strKeyArray(intSelectIndex).Substring(7, 1)))
+            cmbWeek.SelectedItem = strGetWeek(CInt(Me.strKeyArray(intSelectIndex).Substring(7, 1)))
             cmbHour.SelectedItem = Me.strKeyArray(intSelectIndex).Substring(8, 2)
             cmbMinute.SelectedItem = Me.strKeyArray(intSelectIndex).Substring(10, 2)
         End If
@@ -388,10 +388,7 @@ Public Class frmSchedule
 
     End Sub
 
-    ''' <summary>
-    ''' Handles the apply button, not the add button.
-    ''' </summary>
-    Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReg.Click
+    Private Sub cmdReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReg.Click
 
         If intSelectIndex <> -1 Then
             If InputCheck() = True Then
@@ -416,7 +413,7 @@ Public Class frmSchedule
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
 
-        If lsvSelect Is Nothing Or intSelectIndex = -1 Or lsvSelect Is Nothing Then
+        If lsvSelect Is Nothing Or intSelectIndex = -1 Then
             Exit Sub
         End If
 
@@ -465,7 +462,6 @@ Public Class frmSchedule
             cmbType.Enabled = False
             txtTitle.Enabled = False
             txtExecPath.Enabled = False
-            chkSet.Enabled = False
             chkSet.Enabled = False
 
         Else
@@ -552,7 +548,7 @@ Public Class frmSchedule
     ''' <summary>
     ''' Returns the strWeekArray label for a weekday index 0 to 7.
     ''' </summary>
-    Private Function strGetMonth(ByVal intWeek As Int16) As String
+    Private Function strGetWeek(ByVal intWeek As Int16) As String
 
         Return Me.strWeekArray(intWeek)
 
