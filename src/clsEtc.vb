@@ -2,21 +2,19 @@ Option Explicit On
 Imports Microsoft.VisualBasic
 Imports System
 Public Class clsEtc
-    Private Declare Function PlaySound2 Lib "winmm.dll" Alias "mciSendStringA" (ByVal lpstrCommand As String, ByVal lpstrReturnString As String, ByVal uReturnLength As Integer, ByVal hwndCallback As IntPtr) As Integer
+    Private Declare Function mciSendString Lib "winmm.dll" Alias "mciSendStringA" (ByVal lpstrCommand As String, ByVal lpstrReturnString As String, ByVal uReturnLength As Integer, ByVal hwndCallback As IntPtr) As Integer
     ''' <summary>
     ''' Returns without playing when the file is missing or blnSound is False.
     ''' </summary>
     Shared Sub PlaySound(ByVal strFilePath As String)
         If Not IO.File.Exists(strFilePath) Or blnSound = False Then Exit Sub
         Dim fs As New IO.FileStream(strFilePath, IO.FileMode.Open, IO.FileAccess.Read)
-        Dim br As New IO.BinaryReader(fs)
         Try
             ' The path is quoted so paths with spaces stay one argument in the MCI command string.
-            PlaySound2("play """ & strFilePath & """", "", 0, 0)
+            mciSendString("play """ & strFilePath & """", "", 0, 0)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
-        br.Close()
         fs.Close()
     End Sub
     ''' <summary>

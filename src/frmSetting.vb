@@ -210,15 +210,13 @@ Public Class frmSetting
     End Sub
 
     Private Sub cmdPlay1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPlay1.Click, cmdPlay2.Click, cmdPlay3.Click
-        Dim clsEtcObj As clsEtc = New clsEtc()
-
         Select Case CType(sender, Object).name
             Case "cmdPlay1"
-                clsEtcObj.PlaySound(txtSoundPath1.Text)
+                clsEtc.PlaySound(txtSoundPath1.Text)
             Case "cmdPlay2"
-                clsEtcObj.PlaySound(txtSoundPath2.Text)
+                clsEtc.PlaySound(txtSoundPath2.Text)
             Case "cmdPlay3"
-                clsEtcObj.PlaySound(txtSoundPath3.Text)
+                clsEtc.PlaySound(txtSoundPath3.Text)
             Case Else
 
         End Select

@@ -15,7 +15,6 @@ Module mdlTimeSc
     ''' entries.
     ''' </summary>
     Public Sub ScheduleCheck()
-        Dim objEtc As New clsEtc
         Dim strYY As String
         Dim strMM As String
         Dim strDD As String
@@ -58,7 +57,7 @@ Module mdlTimeSc
                     MsgBox(er.Message, MsgBoxStyle.Exclamation, "スケジュール管理　実行エラー")
                 End Try
             ElseIf strType = "alarm" Then
-                objEtc.PlaySound(objXml.GetNodeValue("settings", "alarmsound", "value1"))
+                clsEtc.PlaySound(objXml.GetNodeValue("settings", "alarmsound", "value1"))
                 ' The message box is modal, so later checks wait until it is closed.
                 MsgBox(strTitle & "の時間です。", MsgBoxStyle.MsgBoxSetForeground Or MsgBoxStyle.Information, "スケジュール管理")
             End If
@@ -82,7 +81,7 @@ Module mdlTimeSc
                     MsgBox(er.Message, MsgBoxStyle.Exclamation, "スケジュール管理　実行エラー")
                 End Try
             ElseIf strType = "alarm" Then
-                objEtc.PlaySound(objXml.GetNodeValue("settings", "alarmsound", "value1"))
+                clsEtc.PlaySound(objXml.GetNodeValue("settings", "alarmsound", "value1"))
                 MsgBox(strTitle & "の時間です。", MsgBoxStyle.MsgBoxSetForeground Or MsgBoxStyle.Information, "スケジュール管理")
             End If
         End If
@@ -104,7 +103,7 @@ Module mdlTimeSc
                     MsgBox(er.Message, MsgBoxStyle.Exclamation, "スケジュール管理　実行エラー")
                 End Try
             ElseIf strType = "alarm" Then
-                objEtc.PlaySound(objXml.GetNodeValue("settings", "alarmsound", "value1"))
+                clsEtc.PlaySound(objXml.GetNodeValue("settings", "alarmsound", "value1"))
                 MsgBox(strTitle & "の時間です。", MsgBoxStyle.MsgBoxSetForeground Or MsgBoxStyle.Information, "スケジュール管理")
             End If
         End If
