@@ -68,19 +68,17 @@ Private Enum KeyModifiers As Integer
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim objEtc As New clsEtc
-
+    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'パスを取得
         g_strStartPath = Application.StartupPath
         g_MainForm = Me
         Me.FormBorderStyle = FormBorderStyle.FixedSingle
         'XMLインスタンス生成
-        objXml = New clsXml(g_strStartPath & "\MyPanelData.xml")
+        objXml = New clsXml(g_strStartPath & "\" & c_strXmlName)
 
         ' Creates the settings file before any value is read from it.
-        If Not System.IO.File.Exists(g_strStartPath & "\MyPanelData.xml") Then
-            objXml.strXmlPath = g_strStartPath & "\MyPanelData.xml"
+        If Not System.IO.File.Exists(g_strStartPath & "\" & c_strXmlName) Then
+            objXml.strXmlPath = g_strStartPath & "\" & c_strXmlName
             objXml.CreateXml()
         End If
 
@@ -94,7 +92,7 @@ Private Enum KeyModifiers As Integer
         strHotkey = objXml.GetNodeValue("settings", "hotkey", "value1")
         ' An empty value or "無効" leaves the hotkey unregistered.
         If strHotkey <> "" And strHotkey <> "無効" Then
-            RegisterHotKey(Me.Handle, OrgCInt(GetHotKeyValue(strHotkey)), KeyModifiers.Control, id, lParam)
+            RegisterHotKey(Me.Handle, GetHotKeyValue(strHotkey), KeyModifiers.Control, id, lParam)
         End If
 
         SetSttings()
@@ -130,8 +128,6 @@ Private Enum KeyModifiers As Integer
     End Sub
 
     Private Function RegisterHotKey(ByVal hWnd As IntPtr, ByVal key As Keys, ByVal modifier As KeyModifiers, ByRef id As Integer, ByRef lParam As IntPtr) As Boolean
-        Dim objEtc As New clsEtc
-
         ' Hotkey id from key and modifier. Example: key &H70 with Control (2) gives &H270.
         id = CInt(key) Or CInt(modifier) * &H100
         ' Builds the lParam WndProc expects. Example: key &H70 with Control (2) gives &H00700002.
@@ -141,8 +137,6 @@ Private Enum KeyModifiers As Integer
     End Function
 
     Private Sub timSc_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timSc.Tick
-        Dim objEtc As New clsEtc
-
         ' The first tick waits setInterval() seconds, then ticks every minute. The chime below
         ' relies on one tick falling in minute 00.
         timSc.Interval = 60000
@@ -249,7 +243,7 @@ Private Enum KeyModifiers As Integer
         timInfoDisp.Enabled = True
     End Sub
 
-    Private Sub lblInfo_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblInfo.MouseDown
+    Private Sub lblInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblInfo.MouseDown
         Dim arrTmp() As String
 
         If e.Button = MouseButtons.Left Then
@@ -279,7 +273,7 @@ Private Enum KeyModifiers As Integer
 
     End Sub
 
-    Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         ' The arrow keys step between headlines while the feed reader is closed.
         If objRss.blnRssProcessing Then Exit Sub
@@ -291,9 +285,7 @@ Private Enum KeyModifiers As Integer
 
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        Dim objEtc As New clsEtc
-
+    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         OpacityShow(False, Me)
 
         ' Saves the position before End ends the process.
@@ -306,7 +298,6 @@ Private Enum KeyModifiers As Integer
 
     Private Sub SystemEvents_SessionEnding(ByVal sender As Object, ByVal e As Microsoft.Win32.SessionEndingEventArgs)
 
-        Dim objEtc As New clsEtc
         ' Saves the position when the Windows session ends.
         objXml.InsUpSetItem("location", Me.Left, Me.Top)
 
