@@ -43,13 +43,13 @@ Public Class clsCmenu
         If strMenuSortBox Is Nothing Then
             intMenuCnt = 0
         Else
-            intMenuCnt = CShort(strMenuSortBox.Length)
+            intMenuCnt = strMenuSortBox.Length
         End If
         Dim MenuItem As MenuItem
         Dim intMenuBox As Short
         Dim c As Short
-        Dim Star As Short
-        Dim tmp_strMenuPathBox As String
+        Dim j As Short
+        Dim strSwap As String
 
         '-------------------------------------------------------------------------------------
         '【表示メニュー数】
@@ -65,24 +65,24 @@ Public Class clsCmenu
         '-------------------------------------------------------------------------------------
         '【sortを使用してソートする】
         For c = 1 To intMenuCnt - 1
-            For Star = c - 1 To 0 Step -1
-                If OrgCInt(strMenuSortBox(Star + 1)) >= OrgCInt(strMenuSortBox(Star)) Then
+            For j = c - 1 To 0 Step -1
+                If OrgCInt(strMenuSortBox(j + 1)) >= OrgCInt(strMenuSortBox(j)) Then
                     Exit For
                 End If
 
                 ' Path, text and sort value are swapped together so the three arrays stay aligned
                 ' by index.
-                tmp_strMenuPathBox = strMenuPathBox(Star + 1)
-                strMenuPathBox(Star + 1) = strMenuPathBox(Star)
-                strMenuPathBox(Star) = tmp_strMenuPathBox
+                strSwap = strMenuPathBox(j + 1)
+                strMenuPathBox(j + 1) = strMenuPathBox(j)
+                strMenuPathBox(j) = strSwap
 
-                tmp_strMenuPathBox = strMenuTextBox(Star + 1)
-                strMenuTextBox(Star + 1) = strMenuTextBox(Star)
-                strMenuTextBox(Star) = tmp_strMenuPathBox
+                strSwap = strMenuTextBox(j + 1)
+                strMenuTextBox(j + 1) = strMenuTextBox(j)
+                strMenuTextBox(j) = strSwap
 
-                tmp_strMenuPathBox = strMenuSortBox(Star + 1)
-                strMenuSortBox(Star + 1) = strMenuSortBox(Star)
-                strMenuSortBox(Star) = tmp_strMenuPathBox
+                strSwap = strMenuSortBox(j + 1)
+                strMenuSortBox(j + 1) = strMenuSortBox(j)
+                strMenuSortBox(j) = strSwap
             Next
         Next
 
@@ -162,7 +162,7 @@ Public Class clsCmenu
     Private Sub MenuItem_DrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
         Dim MenuItem As MenuItem = DirectCast(sender, MenuItem)
         Dim b As Brush = Nothing
-        Dim hresult As IntPtr
+        Dim hImg As IntPtr
         Dim sfi As New SHFILEINFO
         Dim Path As String
         Dim intMenuIndex As Short
@@ -197,13 +197,13 @@ Public Class clsCmenu
         End If
 
         If MenuItem.Text <> strSeparator Then
-            intMenuIndex = CShort(MenuItem.Index)
+            intMenuIndex = MenuItem.Index
             ' Only shortcut items take their icon from the target file. A zero result means no
             ' file info was returned, and the icon is skipped.
             If intMenuIndex < intMenuCnt Then
                 Path = strMenuPathBox(intMenuIndex)
-                hresult = SHGetFileInfo(Path, 0, sfi, Marshal.SizeOf(sfi), 256)
-                If Not hresult.Equals(IntPtr.Zero) Then
+                hImg = SHGetFileInfo(Path, 0, sfi, Marshal.SizeOf(sfi), SHGFI_ICON)
+                If Not hImg.Equals(IntPtr.Zero) Then
                     Dim bmp As Bitmap = Icon.FromHandle(sfi.hIcon).ToBitmap()
                     e.Graphics.DrawImage(bmp, rc)
                     bmp.Dispose()
@@ -215,19 +215,19 @@ Public Class clsCmenu
                 ' GetManifestResourceStream finds nothing.
                 Select Case MenuItem.Index
                     Case intMenuCnt + 1
-                        Dim bmp As Object = New Bitmap(objAsm.GetManifestResourceStream("MyPanel.settings1.bmp"))
+                        Dim bmp As New Bitmap(objAsm.GetManifestResourceStream("MyPanel.settings1.bmp"))
                         e.Graphics.DrawImage(bmp, rc)
                         bmp.Dispose()
                     Case intMenuCnt + 2
-                        Dim bmp As Object = New Bitmap(objAsm.GetManifestResourceStream("MyPanel.rss1.bmp"))
+                        Dim bmp As New Bitmap(objAsm.GetManifestResourceStream("MyPanel.rss1.bmp"))
                         e.Graphics.DrawImage(bmp, rc)
                         bmp.Dispose()
                     Case intMenuCnt + 3
-                        Dim bmp As Object = New Bitmap(objAsm.GetManifestResourceStream("MyPanel.alarm1.bmp"))
+                        Dim bmp As New Bitmap(objAsm.GetManifestResourceStream("MyPanel.alarm1.bmp"))
                         e.Graphics.DrawImage(bmp, rc)
                         bmp.Dispose()
                     Case intMenuCnt + 4
-                        Dim bmp As Object = New Bitmap(objAsm.GetManifestResourceStream("MyPanel.exit1.bmp"))
+                        Dim bmp As New Bitmap(objAsm.GetManifestResourceStream("MyPanel.exit1.bmp"))
                         e.Graphics.DrawImage(bmp, rc)
                         bmp.Dispose()
                 End Select

@@ -12,7 +12,7 @@ Partial Public Class clsMenuListbox 'Listbox拡張用
     Private Const intMenuListMax As Integer = 50 'メニューの登録最大数
     Private Const intMenuH As Integer = 18
     Private Const intIconW As Integer = 18 'アイコン幅
-    Private Const intIconh As Integer = 18 'アイコン高
+    Private Const intIconH As Integer = 18 'アイコン高
 
     Public Sub New(ByVal p_Listbox As ListBox)
         Listbox = p_Listbox
@@ -105,12 +105,12 @@ Partial Public Class clsMenuListbox 'Listbox拡張用
             ' background.
             strFileName = strMenuPathBox(intCurrent)
             'アイコン読み込み（SHGFI_ICON）
-            hImg = SHGetFileInfo(strFileName, 0, shfi, System.Runtime.InteropServices.Marshal.SizeOf(shfi), &H100)
+            hImg = SHGetFileInfo(strFileName, 0, shfi, System.Runtime.InteropServices.Marshal.SizeOf(shfi), SHGFI_ICON)
             If Not (hImg.Equals(IntPtr.Zero)) Then
                 Dim img As Bitmap = Icon.FromHandle(shfi.hIcon).ToBitmap
                 ' The icon is drawn 18x18 at the left edge, and the text starts 23px in to clear
                 ' it.
-                e.Graphics.DrawImage(img, e.Bounds.X, e.Bounds.Y, intIconW, intIconh)
+                e.Graphics.DrawImage(img, e.Bounds.X, e.Bounds.Y, intIconW, intIconH)
                 img.Dispose()
                 DestroyIcon(shfi.hIcon)
             End If
