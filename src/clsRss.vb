@@ -19,7 +19,7 @@ Public Class clsRss
 
     Public Sub New()
         ' Starting at the feed count makes the first rotation wrap its search to index 0.
-        intCurrentRss = OrgCInt(CType(objXml.GetNodeValueArray("rss", "title", "sort").Length, String))
+        intCurrentRss = objXml.GetNodeValueArray("rss", "title", "sort").Length
     End Sub
 
     ''' <summary>
@@ -62,7 +62,6 @@ Public Class clsRss
         Dim intNext As Short
 
         strTitle = "MyPanel"
-        strInfo = Nothing
         strInfo = ""
         intInfoStrStart = 0
 
