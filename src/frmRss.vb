@@ -614,7 +614,7 @@ Public Class frmRss
                     End If
                 Next intTemp2
                 If blnCheck = True Then
-                    cmbGroup.Items.Add((strGroupBox(intTemp1)))
+                    cmbGroup.Items.Add(strGroupBox(intTemp1))
                 End If
             Next intTemp1
             '値が見つかればそれを選択状態にする
@@ -767,7 +767,7 @@ Public Class frmRss
 
         Dim intBaceIndex As Int16 = intSelectIndex
         Dim intMoveIndex As Int16
-        Dim strGarbageArray As String
+        Dim strSwap As String
 
         ' The button is identified by its control name. Renaming cmdUpper or cmdUnder in the
         ' designer breaks this Select.
@@ -790,37 +790,37 @@ Public Class frmRss
 
         ' The order array is left out of the swap on purpose. Order numbers stay tied to
         ' positions, and only the feed data trades places.
-        strGarbageArray = strGroupBox(intBaceIndex)
+        strSwap = strGroupBox(intBaceIndex)
         strGroupBox(intBaceIndex) = strGroupBox(intMoveIndex)
-        strGroupBox(intMoveIndex) = strGarbageArray
+        strGroupBox(intMoveIndex) = strSwap
 
-        strGarbageArray = strTitleBox(intBaceIndex)
+        strSwap = strTitleBox(intBaceIndex)
         strTitleBox(intBaceIndex) = strTitleBox(intMoveIndex)
-        strTitleBox(intMoveIndex) = strGarbageArray
+        strTitleBox(intMoveIndex) = strSwap
 
-        strGarbageArray = strUrlBox(intBaceIndex)
+        strSwap = strUrlBox(intBaceIndex)
         strUrlBox(intBaceIndex) = strUrlBox(intMoveIndex)
-        strUrlBox(intMoveIndex) = strGarbageArray
+        strUrlBox(intMoveIndex) = strSwap
 
-        strGarbageArray = strGetInfoNodeBox(intBaceIndex)
+        strSwap = strGetInfoNodeBox(intBaceIndex)
         strGetInfoNodeBox(intBaceIndex) = strGetInfoNodeBox(intMoveIndex)
-        strGetInfoNodeBox(intMoveIndex) = strGarbageArray
+        strGetInfoNodeBox(intMoveIndex) = strSwap
 
-        strGarbageArray = strGetCatBox(intBaceIndex)
+        strSwap = strGetCatBox(intBaceIndex)
         strGetCatBox(intBaceIndex) = strGetCatBox(intMoveIndex)
-        strGetCatBox(intMoveIndex) = strGarbageArray
+        strGetCatBox(intMoveIndex) = strSwap
 
-        strGarbageArray = strCatNodeBox(intBaceIndex)
+        strSwap = strCatNodeBox(intBaceIndex)
         strCatNodeBox(intBaceIndex) = strCatNodeBox(intMoveIndex)
-        strCatNodeBox(intMoveIndex) = strGarbageArray
+        strCatNodeBox(intMoveIndex) = strSwap
 
-        strGarbageArray = strSetBox(intBaceIndex)
+        strSwap = strSetBox(intBaceIndex)
         strSetBox(intBaceIndex) = strSetBox(intMoveIndex)
-        strSetBox(intMoveIndex) = strGarbageArray
+        strSetBox(intMoveIndex) = strSwap
 
-        strGarbageArray = strStatusBox(intBaceIndex)
+        strSwap = strStatusBox(intBaceIndex)
         strStatusBox(intBaceIndex) = strStatusBox(intMoveIndex)
-        strStatusBox(intMoveIndex) = strGarbageArray
+        strStatusBox(intMoveIndex) = strSwap
 
         'リストビュー、ツリービュー更新
         ' The index moves first: inserting the selected row raises SelectedIndexChanged, whose

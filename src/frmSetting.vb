@@ -104,7 +104,7 @@ Public Class frmSetting
     End Sub
 
     Private Sub strGetFilePath(ByVal strMethod As String, ByRef strRtn As String)
-        Dim strFilePath As OpenFileDialog = New OpenFileDialog
+        Dim ofd As OpenFileDialog = New OpenFileDialog
         Dim strFileter As String
 
         Select Case strMethod
@@ -117,38 +117,38 @@ Public Class frmSetting
             Case Else
         End Select
 
-        strFilePath.Filter = strFileter
-        strFilePath.Title = "開くファイルを選択して開いてください。"
+        ofd.Filter = strFileter
+        ofd.Title = "開くファイルを選択して開いてください。"
 
-        If strFilePath.ShowDialog() And strFilePath.FileName.Length > 0 Then
-            If strFilePath.FileName <> "" Then
-                strRtn = strFilePath.FileName
+        If ofd.ShowDialog() And ofd.FileName.Length > 0 Then
+            If ofd.FileName <> "" Then
+                strRtn = ofd.FileName
             End If
         End If
 
     End Sub
 
     Private Sub strGetFolder(ByRef strRtn As String)
-        Dim strDir As FolderBrowserDialog = New FolderBrowserDialog
+        Dim fbd As FolderBrowserDialog = New FolderBrowserDialog
         Dim ls_r As DialogResult
 
-        strDir.Description = "インポートするショートカットが格納されているフォルダを指定してください。"
+        fbd.Description = "インポートするショートカットが格納されているフォルダを指定してください。"
 
         If IO.Directory.Exists(txtShcutImpPath.Text) Then
-            strDir.SelectedPath = txtShcutImpPath.Text
-            strDir.RootFolder = Environment.SpecialFolder.Personal
+            fbd.SelectedPath = txtShcutImpPath.Text
+            fbd.RootFolder = Environment.SpecialFolder.Personal
         Else
-            strDir.RootFolder = Environment.SpecialFolder.Desktop
-            strDir.SelectedPath = System.Windows.Forms.Application.StartupPath
+            fbd.RootFolder = Environment.SpecialFolder.Desktop
+            fbd.SelectedPath = System.Windows.Forms.Application.StartupPath
         End If
 
-        strDir.ShowNewFolderButton = False
-        strDir.RootFolder = Environment.SpecialFolder.MyComputer
+        fbd.ShowNewFolderButton = False
+        fbd.RootFolder = Environment.SpecialFolder.MyComputer
 
-        ls_r = strDir.ShowDialog(Me)
+        ls_r = fbd.ShowDialog(Me)
         If ls_r = Windows.Forms.DialogResult.OK Then
-            If strDir.SelectedPath <> "" Then
-                strRtn = strDir.SelectedPath
+            If fbd.SelectedPath <> "" Then
+                strRtn = fbd.SelectedPath
             End If
         End If
 
@@ -157,7 +157,7 @@ Public Class frmSetting
     Private Sub cmdSound_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSound3.Click, cmdSound2.Click, cmdSound1.Click, cmdMmenuPath.Click, cmdShcutImp.Click
         ' Handlers dispatch on the control Name, so renaming a button silently drops it out of
         ' this Select.
-        Select Case CType(sender, Object).name
+        Select Case CType(sender, Button).Name
             Case "cmdSound1"
                 ' The Text property is passed ByRef, so VB copies the result back into the text
                 ' box after the call. When the dialog is cancelled, the old text is written back
@@ -210,7 +210,7 @@ Public Class frmSetting
     End Sub
 
     Private Sub cmdPlay1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPlay1.Click, cmdPlay2.Click, cmdPlay3.Click
-        Select Case CType(sender, Object).name
+        Select Case CType(sender, Button).Name
             Case "cmdPlay1"
                 clsEtc.PlaySound(txtSoundPath1.Text)
             Case "cmdPlay2"
